@@ -66,6 +66,8 @@ Partial Public Class NetAnalyzer
         Try
             'start progress bar
             Me.Show()
+            ' Show raises Load the first time, which enables Timer2; its tick would start a second run.
+            Timer2.Enabled = False
             bHalt = False
             ' sOutputString is Shared, so clearing it clears the result for every instance.
             sOutputString = Nothing
