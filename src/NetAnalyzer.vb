@@ -161,7 +161,7 @@ Partial Public Class NetAnalyzer
         Return strAppPath
     End Function
 
-    Private Sub frmProcess_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub NetAnalyzer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         iCount = 1
         sCaption = "Analyzing library"
         Me.Text = "Analyzing ..."
