@@ -46,7 +46,7 @@ Partial Public Class NetAnalyzer
             Dim theAssembly As System.Reflection.Assembly = _
                 System.Reflection.Assembly.LoadFrom(strAssembly)
             ' GetTypes throws if any type cannot be loaded, so that also returns False.
-            Dim MyTypes() As System.Type = theAssembly.GetTypes()
+            theAssembly.GetTypes()
             Return True
         Catch theEx As Exception
             Return False
@@ -99,7 +99,6 @@ Partial Public Class NetAnalyzer
         End Try
 
         Me.Hide()
-        Exit Function
 
     End Function
 
